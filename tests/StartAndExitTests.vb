@@ -47,9 +47,10 @@ Public Class StartAndExitTests
     Private Function Xdotool(ByVal arguments As String) As String
         Dim start As New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Using run As Process = Process.Start(start)
-            Dim output As String = run.StandardOutput.ReadToEnd()
-            Assert.True(run.WaitForExit(20000), "xdotool " & arguments)
-            Return output.Trim()
+            Dim ended As Boolean = run.WaitForExit(20000)
+            If Not ended Then run.Kill()
+            Assert.True(ended, "xdotool " & arguments)
+            Return run.StandardOutput.ReadToEnd().Trim()
         End Using
     End Function
 
