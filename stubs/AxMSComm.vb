@@ -24,10 +24,7 @@ Namespace AxMSCommLib
         Public Property OcxState As System.Windows.Forms.AxHost.State
 
         ''' <summary>True opens port CommPort for writing and raises an error when it isn't there; False closes it.</summary>
-        Public Property PortOpen As Boolean
-            Get
-                Return port IsNot Nothing
-            End Get
+        Public WriteOnly Property PortOpen As Boolean
             Set(value As Boolean)
                 If value Then
                     port = New FileStream("COM" & CommPort, FileMode.Open, FileAccess.Write)

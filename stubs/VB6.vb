@@ -28,7 +28,7 @@ Namespace Microsoft.VisualBasic.Compatibility
         End Function
 
         Public Shared Function CopyArray(ByVal Src As Array) As Array
-            Return If(Src Is Nothing, Nothing, CType(Src.Clone(), Array))
+            Return CType(Src.Clone(), Array)
         End Function
 
     End Class

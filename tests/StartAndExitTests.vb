@@ -8,13 +8,13 @@ Public Class StartAndExitTests
     <Fact>
     Public Sub StartShowsTheFormAndItsTrayIconAndRunsLoad()
         PortFolder()
-        Dim form As Form1 = NewForm()
-        Assert.True(form.Visible)
-        Assert.True(form.NotifyIcon1.Visible)
-        Assert.NotNull(form.NotifyIcon1.Icon)
-        ' Load sets the back colour that it keys out.
-        Assert.Equal(ColorTranslator.FromOle(&HFF0101).ToArgb(), form.BackColor.ToArgb())
-        form.Dispose()
+        Using form As Form1 = NewForm()
+            Assert.True(form.Visible)
+            Assert.True(form.NotifyIcon1.Visible)
+            Assert.NotNull(form.NotifyIcon1.Icon)
+            ' Load sets the back colour that it keys out.
+            Assert.Equal(ColorTranslator.FromOle(&HFF0101).ToArgb(), form.BackColor.ToArgb())
+        End Using
     End Sub
 
     ''' <summary>Label5, the tray item and closing the window end the process through End, so this
