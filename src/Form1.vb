@@ -73,11 +73,6 @@ Friend Class Form1
     Dim T1 As Short
 
     Private Sub Form1_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
-        Dim Button As Short = eventArgs.Button \ &H100000
-        Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
-        Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
-        Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
-
         ' Pressing the button gives the form the mouse capture. Releasing it lets the move loop
         ' started below take the mouse. &HF012 is SC_MOVE plus 2 (HTCAPTION), which moves the
         ' borderless window as if its title bar were dragged.
@@ -295,16 +290,14 @@ Friend Class Form1
     Private Sub Label3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label3.Click
 
         Dim temp1 As Short
-        Dim receivedata(6) As Byte
-        Dim charvalue As String
         Dim senddata(6) As Byte
         Dim banxin(4) As Byte, temp2 As Object, temp_head(41) As Byte
-        Dim temp3 As Object, temp4, temp5 As Short
-        Dim acc, acc1, temp_head1, temp_number, acc_var1, head_temp As Object
+        Dim temp3 As Object, temp5 As Short
+        Dim acc, acc1 As Object
         Dim temp_length As Short
         Dim showdata(,) As Byte
         Dim temp_variab As Short, b As Object, a$
-        Dim a1(), Showresult() As Byte
+        Dim Showresult() As Byte
 
 
         ' Trim makes a text of only spaces count as empty. Any other text is sent with its spaces
@@ -345,7 +338,7 @@ Friend Class Form1
         ' With this cap, temp5 is at most 200 * 6 / 8 = 150, which still fits in the single header
         ' byte temp_head(13).
         If temp_length > 200 Then
-            MsgBox("数据长度为" & CStr(temp_length) & "超过200的部分将不被显示！", MsgBoxStyle.Information, "LEPOW温馨提示")
+            MsgBox("数据长度为" & temp_length & "超过200的部分将不被显示！", MsgBoxStyle.Information, "LEPOW温馨提示")
             temp_length = 200
         End If
         ' Each character takes a 6-bit cell, so a row needs temp_length * 6 / 8 bytes, rounded up.
@@ -473,7 +466,7 @@ Friend Class Form1
     ''' Sends the PC's hour and minute, taken at the moment of the click, to every port that opens.
     ''' </summary>
     Private Sub Label4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label4.Click
-        Dim temp_head As Object, senddata(6), temp2(6), temp3(41) As Byte, temp, temp_head1, b As Object, banxin(4), Showtime(4) As Byte
+        Dim temp_head As Object, temp3(41) As Byte, temp, temp_head1, b As Object, banxin(4), Showtime(4) As Byte
         Label4.Enabled = False
 
         banxin(0) = &H48

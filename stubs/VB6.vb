@@ -9,20 +9,6 @@ Namespace Microsoft.VisualBasic.Compatibility
         Private Sub New()
         End Sub
 
-        Public Shared Function PixelsToTwipsX(ByVal X As Double) As Double
-            Return X * 1440 / ScreenDpi(True)
-        End Function
-
-        Public Shared Function PixelsToTwipsY(ByVal Y As Double) As Double
-            Return Y * 1440 / ScreenDpi(False)
-        End Function
-
-        Private Shared Function ScreenDpi(ByVal horizontal As Boolean) As Single
-            Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromHwnd(IntPtr.Zero)
-                Return If(horizontal, g.DpiX, g.DpiY)
-            End Using
-        End Function
-
         Public Shared Function GetItemString(ByVal LB As ComboBox, ByVal Index As Integer) As String
             Return LB.GetItemText(LB.Items(Index))
         End Function
