@@ -285,15 +285,15 @@ Friend Class Form1
     ''' <summary>
     ''' Renders Text2 in the PicLib font and packs it into 12 rows of temp5 bytes. It sends the
     ''' result to every serial port that opens: first banxin, then a short wait, then the 42-byte
-    ''' temp_head, then the rows.
+    ''' header, then the rows.
     ''' </summary>
     Private Sub Label3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label3.Click
 
         Dim temp1 As Short
         Dim senddata(6) As Byte
-        Dim banxin(4) As Byte, temp2 As Object, temp_head(41) As Byte
-        Dim temp3 As Object, temp5 As Short
-        Dim acc, acc1 As Object
+        Dim banxin(4) As Byte, temp2 As Object, header(41) As Byte
+        Dim headerText As Object, temp5 As Short
+        Dim headerParts, acc1 As Object
         Dim temp_length As Short
         Dim showdata(,) As Byte
         Dim temp_variab As Short, b As Object, a$
@@ -319,10 +319,10 @@ Friend Class Form1
         banxin(4) = &H6F
         ' This holds 42 space-separated hex bytes. The parse loop below reads exactly indexes 0 to
         ' 41, so the string must keep 42 entries.
-        temp3 = "00 04 11 22 33 44 55 66 77 00 08 00 00 04 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00"
-        acc = Split(temp3, Delimiter:=" ")
+        headerText = "00 04 11 22 33 44 55 66 77 00 08 00 00 04 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00"
+        headerParts = Split(headerText, Delimiter:=" ")
         For acc1 = 0 To 41
-            temp_head(acc1) = Val("&H" & acc(acc1))
+            header(acc1) = Val("&H" & headerParts(acc1))
         Next
         GetPicLib()
         a$ = Text2.Text
@@ -336,7 +336,7 @@ Friend Class Form1
             End If
         Next
         ' With this cap, temp5 is at most 200 * 6 / 8 = 150, which still fits in the single header
-        ' byte temp_head(13).
+        ' byte header(13).
         If temp_length > 200 Then
             MsgBox("数据长度为" & temp_length & "超过200的部分将不被显示！", MsgBoxStyle.Information, "LEPOW温馨提示")
             temp_length = 200
@@ -396,7 +396,7 @@ Friend Class Form1
             Next
         End If
         ' The header carries the bytes-per-row count at index 13.
-        temp_head(13) = temp5
+        header(13) = temp5
         MSComm1.Settings = "9600,n,8,1"
 
         ' Probes the ports again so that only ports that open right now get the data. Index 0 is
@@ -423,7 +423,7 @@ Friend Class Form1
                     Loop
                     Timer1.Enabled = False
 
-                    MSComm1.Output = VB6.CopyArray(temp_head)
+                    MSComm1.Output = VB6.CopyArray(header)
                     ' Each Output call sends one row of temp5 bytes, 12 calls in all after the
                     ' header.
                     ReDim Showresult(temp5 - 1)
@@ -466,7 +466,7 @@ Friend Class Form1
     ''' Sends the PC's hour and minute, taken at the moment of the click, to every port that opens.
     ''' </summary>
     Private Sub Label4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label4.Click
-        Dim temp_head As Object, temp3(41) As Byte, temp, temp_head1, b As Object, banxin(4), Showtime(4) As Byte
+        Dim headerParts As Object, header(41) As Byte, temp, headerText, b As Object, banxin(4), Showtime(4) As Byte
         Label4.Enabled = False
 
         banxin(0) = &H48
@@ -481,10 +481,10 @@ Friend Class Form1
         ' bytes are written to each port.
         Showtime(3) = Hour(Now)
         Showtime(4) = Minute(Now)
-        temp_head1 = "00 04 11 22 33 44 55 66 77 00 08 00 00 05 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00"
-        temp_head = Split(temp_head1, Delimiter:=" ")
+        headerText = "00 04 11 22 33 44 55 66 77 00 08 00 00 05 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00 08 04 00 00"
+        headerParts = Split(headerText, Delimiter:=" ")
         For temp = 0 To 41
-            temp3(temp) = Val("&H" & temp_head(temp))
+            header(temp) = Val("&H" & headerParts(temp))
         Next
         MSComm1.Settings = "9600,n,8,1"
         Combo1_DropDown(Combo1, New System.EventArgs())
