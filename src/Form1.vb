@@ -70,7 +70,7 @@ Friend Class Form1
     ''' filled.
     ''' </summary>
     Dim PicLib(96, 8) As Byte
-    Dim T1 As Short
+    Dim tickCount As Short
 
     Private Sub Form1_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         ' Pressing the button gives the form the mouse capture. Releasing it lets the move loop
@@ -283,20 +283,20 @@ Friend Class Form1
     End Sub
 
     ''' <summary>
-    ''' Renders Text2 in the PicLib font and packs it into 12 rows of temp5 bytes. It sends the
+    ''' Renders Text2 in the PicLib font and packs it into 12 rows of rowLength bytes. It sends the
     ''' result to every serial port that opens: first banxin, then a short wait, then the 42-byte
     ''' header, then the rows.
     ''' </summary>
     Private Sub Label3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label3.Click
 
-        Dim temp1 As Short
+        Dim charCode As Short
         Dim senddata(6) As Byte
         Dim banxin(4) As Byte, temp2 As Object, header(41) As Byte
-        Dim headerText As Object, temp5 As Short
+        Dim headerText As Object, rowLength As Short
         Dim headerParts, acc1 As Object
         Dim temp_length As Short
         Dim showdata(,) As Byte
-        Dim temp_variab As Short, b As Object, a$
+        Dim bitOffset As Short, b As Object, a$
         Dim Showresult() As Byte
 
 
@@ -335,8 +335,8 @@ Friend Class Form1
                 Exit For
             End If
         Next
-        ' With this cap, temp5 is at most 200 * 6 / 8 = 150, which still fits in the single header
-        ' byte header(13).
+        ' With this cap, rowLength is at most 200 * 6 / 8 = 150, which still fits in the single
+        ' header byte header(13).
         If temp_length > 200 Then
             MsgBox("数据长度为" & temp_length & "超过200的部分将不被显示！", MsgBoxStyle.Information, "LEPOW温馨提示")
             temp_length = 200
@@ -344,59 +344,59 @@ Friend Class Form1
         ' Each character takes a 6-bit cell, so a row needs temp_length * 6 / 8 bytes, rounded up.
         ' Example: 8 characters are 48 bits, which is 6 bytes. 5 characters are 30 bits, which
         ' rounds up to 4 bytes.
-        temp5 = temp_length * 6 \ 8
+        rowLength = temp_length * 6 \ 8
         If (temp_length * 6 Mod 8) <> 0 Then
-            temp5 = temp5 + 1
+            rowLength = rowLength + 1
         End If
         ' Only rows 0 to 6 are ever filled. Rows 7 to 11 stay zero but are still sent, because the
-        ' send loop writes 12 rows of temp5 bytes each.
-        ReDim showdata(12, temp5)
-        temp_variab = 0
+        ' send loop writes 12 rows of rowLength bytes each.
+        ReDim showdata(12, rowLength)
+        bitOffset = 0
         b = 0
         For acc1 = 1 To temp_length
-            ' A negative temp_variab means the previous character did not fit in the byte before
+            ' A negative bitOffset means the previous character did not fit in the byte before
             ' b, and its remaining bits must go at the top of byte b. This step must run before
             ' senddata is refilled for the current character, because it shifts the previous
             ' character's rows.
-            If temp_variab < 0 Then
+            If bitOffset < 0 Then
                 For temp2 = 0 To 6
-                    ' Shifting left by 6 + temp_variab moves the bits that were cut off to the top
+                    ' Shifting left by 6 + bitOffset moves the bits that were cut off to the top
                     ' of the byte. Example: a character started at offset 6, so only its top 2
-                    ' bits fit, and temp_variab became -4. The remaining 4 bits are shifted left
+                    ' bits fit, and bitOffset became -4. The remaining 4 bits are shifted left
                     ' by 2 and fill bits 7 to 4, so the next character starts at offset 4.
-                    showdata(temp2, b) = showdata(temp2, b) + Int(senddata(temp2) * 2 ^ (6 + temp_variab)) Mod 256
+                    showdata(temp2, b) = showdata(temp2, b) + Int(senddata(temp2) * 2 ^ (6 + bitOffset)) Mod 256
                 Next
-                temp_variab = Math.Abs(temp_variab)
+                bitOffset = Math.Abs(bitOffset)
             End If
             For temp2 = 0 To 6
-                temp1 = Asc(Mid(a$, acc1, 1))
+                charCode = Asc(Mid(a$, acc1, 1))
                 ' Characters outside 32 to 127 are drawn as a space. The PicLib index is the
                 ' character code minus 31, so code 32 uses entry 1 and code 127 uses entry 96.
-                If temp1 < 32 Or temp1 > 127 Then temp1 = 32
-                senddata(temp2) = PicLib(temp1 - 31, temp2)
+                If charCode < 32 Or charCode > 127 Then charCode = 32
+                senddata(temp2) = PicLib(charCode - 31, temp2)
                 ' The bits of neighbouring characters never overlap, so adding acts as a bitwise
-                ' OR and the Byte cannot overflow. Dividing by 2 ^ temp_variab shifts the row
+                ' OR and the Byte cannot overflow. Dividing by 2 ^ bitOffset shifts the row
                 ' right to the current bit offset in byte b. Bits that fall off the right end are
                 ' added to the next byte by the spill step above.
-                showdata(temp2, b) = showdata(temp2, b) + Int(senddata(temp2) / (2 ^ temp_variab)) Mod 256
+                showdata(temp2, b) = showdata(temp2, b) + Int(senddata(temp2) / (2 ^ bitOffset)) Mod 256
             Next
             ' Offsets run 0, 6, 4, 2 and then back to 0, so four characters fill exactly three
             ' bytes. When the sum is exactly 8, the new offset is 0 and nothing spills.
-            temp_variab = temp_variab + 6
-            If temp_variab >= 8 Then
-                temp_variab = 8 - temp_variab
+            bitOffset = bitOffset + 6
+            If bitOffset >= 8 Then
+                bitOffset = 8 - bitOffset
                 b = b + 1
             End If
         Next
         ' The last character may still have bits left over. They are written here because the loop
         ' does not run again.
-        If temp_variab < 0 Then
+        If bitOffset < 0 Then
             For temp2 = 0 To 6
-                showdata(temp2, b) = showdata(temp2, b) + Int(senddata(temp2) * 2 ^ (6 + temp_variab)) Mod 256
+                showdata(temp2, b) = showdata(temp2, b) + Int(senddata(temp2) * 2 ^ (6 + bitOffset)) Mod 256
             Next
         End If
         ' The header carries the bytes-per-row count at index 13.
-        header(13) = temp5
+        header(13) = rowLength
         MSComm1.Settings = "9600,n,8,1"
 
         ' Probes the ports again so that only ports that open right now get the data. Index 0 is
@@ -413,22 +413,22 @@ Friend Class Form1
                 If Err.Number = 0 Then
                     MSComm1.Output = VB6.CopyArray(banxin)
                     ' Waits for ten Timer1 ticks between the first five bytes and the header. Tick
-                    ' is raised on this UI thread, so the loop must call DoEvents or T1 never
-                    ' changes. Interval is 1, but a Windows Forms timer ticks no faster than the
-                    ' system timer allows, so the pause is longer than 10 ms.
-                    T1 = 0
+                    ' is raised on this UI thread, so the loop must call DoEvents or tickCount
+                    ' never changes. Interval is 1, but a Windows Forms timer ticks no faster than
+                    ' the system timer allows, so the pause is longer than 10 ms.
+                    tickCount = 0
                     Timer1.Enabled = True
-                    Do While T1 < 10
+                    Do While tickCount < 10
                         System.Windows.Forms.Application.DoEvents()
                     Loop
                     Timer1.Enabled = False
 
                     MSComm1.Output = VB6.CopyArray(header)
-                    ' Each Output call sends one row of temp5 bytes, 12 calls in all after the
+                    ' Each Output call sends one row of rowLength bytes, 12 calls in all after the
                     ' header.
-                    ReDim Showresult(temp5 - 1)
+                    ReDim Showresult(rowLength - 1)
                     For acc1 = 0 To 11
-                        For temp2 = 0 To temp5 - 1
+                        For temp2 = 0 To rowLength - 1
                             Showresult(temp2) = showdata(acc1, temp2)
                             System.Windows.Forms.Application.DoEvents()
                         Next
@@ -523,10 +523,11 @@ Friend Class Form1
     End Sub
 
     ''' <summary>
-    ''' Counts ticks only for the wait loop in Label3_Click, which resets T1 to 0 before each wait.
+    ''' Counts ticks only for the wait loop in Label3_Click, which resets tickCount to 0 before
+    ''' each wait.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
-        T1 = T1 + 1
+        tickCount = tickCount + 1
     End Sub
 
 
